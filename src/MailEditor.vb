@@ -217,7 +217,7 @@ Public Class MailEditor
         End If
         tmpConnection = Owner
         If dbConn Is Nothing Then Exit Sub
-        dbConn.Open()
+        If dbConn.State <> ConnectionState.Open Then dbConn.Open()
         sSQL = New OleDb.OleDbCommand
         sSQL.Connection = dbConn
         sSQL.CommandText = "SELECT TOP 1 * FROM " & sOwner & "Adressen" & ""
@@ -810,7 +810,7 @@ Public Class MailEditor
         sOutput &= "chkIndividual=" & chkIndividual.Checked & vbCrLf
 
         Dim fPath As String = Application.ExecutablePath
-        fPath = fPath.Substring(0, fPath.LastIndexOf("\"))
+        fPath = Path.GetDirectoryName(fPath)
 
         Dim fName As String = GetSetting("SolvaTor", "Webeditor", "LastTemplatePath", "")
 
@@ -863,7 +863,7 @@ Public Class MailEditor
 
     Private Sub LadenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LadenToolStripMenuItem.Click
         Dim fPath As String = Application.ExecutablePath
-        fPath = fPath.Substring(0, fPath.LastIndexOf("\"))
+        fPath = Path.GetDirectoryName(fPath)
 
         Dim fName As String = ""
         Dim sFileContent As String = ""

@@ -184,11 +184,11 @@ Friend Class dlgImage
 
     Private Sub cmbDatafield_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDatafield.SelectedIndexChanged
         Dim orig As String = Application.ExecutablePath
-        orig = orig.Substring(0, orig.LastIndexOf("\"))
+        orig = IO.Path.GetDirectoryName(orig)
         Label2.Enabled = (cmbDatafield.Text = "")
         cmdSrc.Enabled = Label2.Enabled
         txtSrc.Enabled = Label2.Enabled
         ' A bound data field replaces the source with dummy.jpg in the executable's folder.
-        If Not txtSrc.Enabled Then txtSrc.Text = orig & "\dummy.jpg"
+        If Not txtSrc.Enabled Then txtSrc.Text = IO.Path.Combine(orig, "dummy.jpg")
     End Sub
 End Class

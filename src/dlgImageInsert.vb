@@ -139,17 +139,17 @@ Public Class dlgImageInsert
         End If
         If optDatabase.Checked Then
             Dim laufwerk As String = Assembly.GetExecutingAssembly().Location
-            laufwerk = laufwerk.Substring(0, laufwerk.LastIndexOf("\"))
+            laufwerk = Path.GetDirectoryName(laufwerk)
             Dim iimg As HTMLImg
             Dim imge As Object
             ' A marker path lets the new element be found among all images; it is then repointed
             ' to dummy.jpg, with the field placeholder stored as DataSrc.
-            frm.wb_.Document.ExecCommand("InsertImage", False, laufwerk & "\dummy1.jpg")
+            frm.wb_.Document.ExecCommand("InsertImage", False, Path.Combine(laufwerk, "dummy1.jpg"))
             For Each imge In frm.wb_.Document.Images
                 iimg = imge.DomElement
-                If (imge.outerhtml.contains(laufwerk & "\dummy1.jpg")) Then
+                If (imge.outerhtml.contains(Path.Combine(laufwerk, "dummy1.jpg"))) Then
                     imge.SetAttribute("border", "0")
-                    iimg.src = laufwerk & "\dummy.jpg"
+                    iimg.src = Path.Combine(laufwerk, "dummy.jpg")
                     iimg.style.setAttribute("DataSrc", cmbImage.Text, vbTextCompare)
                 End If
             Next

@@ -394,7 +394,7 @@ Module modMail
 
             End If
 
-            IE.Parent.InnerHtml = IMG.outerHTML
+            IE.OuterHtml = IMG.outerHTML
 
         Next
 
@@ -480,7 +480,7 @@ Module modMail
                 End If
 
 
-                IE.Parent.InnerHtml = IMG.outerHTML
+                IE.OuterHtml = IMG.outerHTML
                 fi = Nothing
             End If
 
