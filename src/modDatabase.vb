@@ -17,6 +17,7 @@ Module modDatabase
     Sub Connect()
         If glbConfigFile = "" OrElse Not File.Exists(glbConfigFile) Then Exit Sub
         Dim sConnection As String = ""
+        sTableOwner = ""
         For Each myLine As String In File.ReadAllLines(glbConfigFile)
             Dim myPos As Integer = myLine.IndexOf("=")
             If myPos >= 0 Then

@@ -98,10 +98,6 @@ Module modMail
 
         s = New Net.Mail.SmtpClient
 
-        With s
-            .UseDefaultCredentials = True
-        End With
-
         tp = IO.Path.GetTempPath
         g = Guid.NewGuid
         ' A fresh folder named by a GUID holds only this message, so Dir below finds exactly the
@@ -537,6 +533,7 @@ Module modMail
                 ' looked up here.
                 If InStr(tmp, "<<") > 0 Then tmp = parseMail(tmp, con, iOptions)
 
+                FieldContent = ""
                 If con.Fields.ContainsKey(tmp) Then
                     FieldContent = con.Fields.Item(tmp)
                 End If
@@ -761,10 +758,6 @@ Module modMail
             y.Credentials = cred
             y.EnableSsl = EnableSSL
 
-
-        Else
-
-            y.UseDefaultCredentials = True
 
         End If
 

@@ -119,10 +119,10 @@ Namespace Global.System.Windows.Forms
 
         ''' <summary>
         ''' Stand-in only, in place of the user's mouse: selects the element's content ("Text"),
-        ''' or the element itself ("Control").
+        ''' or the element itself ("Control"); Nothing puts the caret at the end of the body.
         ''' </summary>
         Public Sub SelectElement(element As HtmlElement, Optional asControl As Boolean = False)
-            Dom.Select(element.Node, asControl)
+            Dom.Select(element?.Node, asControl)
         End Sub
     End Class
 

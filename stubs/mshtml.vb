@@ -558,7 +558,8 @@ Namespace Global.mshtml
             {"InsertHorizontalRule", {"insert", "HR"}}, {"InsertImage", {"insert", "IMG", "src"}},
             {"Cut", {"cut"}}, {"Copy", {"copy"}}, {"Paste", {"paste"}}, {"Undo", {"undo"}}, {"Redo", {"redo"}}}
 
-        Private Shared ReadOnly Blocks As String() = {"P", "DIV", "H1", "H2", "H3", "H4", "H5", "H6", "LI", "TD", "TH", "BLOCKQUOTE", "PRE", "BODY"}
+        Private Shared ReadOnly Paragraphs As String() = {"P", "DIV", "H1", "H2", "H3", "H4", "H5", "H6", "BLOCKQUOTE", "PRE"}
+        Private Shared ReadOnly Blocks As String() = Paragraphs.Concat({"LI", "TD", "TH"}).ToArray
 
         Friend Sub New(markup As String)
             Load(markup)
@@ -679,14 +680,25 @@ Namespace Global.mshtml
                         link.TextContent = CStr(value)
                         InsertAtSelection(link)
                     End If
-                Case "block"
-                    WrapContent(el, cmd(1))
-                Case "list"
-                    WrapNode(WrapContent(el, "LI"), cmd(1))
-                Case "align"
+                Case "block", "list", "align"
+                    ' A paragraph is indented or turned into a list item as a whole; a cell, list
+                    ' item or the body keeps its place and its content is wrapped.
                     Dim block = Ancestors(el).FirstOrDefault(Function(b) Blocks.Contains(b.TagName.ToUpper))
-                    If block Is Nothing Then block = WrapContent(el, "P")
-                    block.SetAttribute("align", cmd(1))
+                    Dim whole = block IsNot Nothing AndAlso Paragraphs.Contains(block.TagName.ToUpper)
+                    If cmd(0) = "align" Then
+                        If block Is Nothing Then block = WrapContent(el, "P")
+                        block.SetAttribute("align", cmd(1))
+                    ElseIf cmd(0) = "block" Then
+                        If whole Then WrapNode(block, cmd(1)) Else WrapContent(If(block, el), cmd(1))
+                    ElseIf whole Then
+                        Dim li = Dom.CreateElement("LI")
+                        li.Append(block.ChildNodes.ToArray)
+                        block.Replace(li)
+                        WrapNode(li, cmd(1))
+                        If sel.Node Is block Then sel.Node = li
+                    Else
+                        WrapNode(WrapContent(If(block, el), "LI"), cmd(1))
+                    End If
                 Case "unwrap"
                     If sel.Node Is Nothing Then Return False
                     Dim tags = cmd(1).Split(" "c)
