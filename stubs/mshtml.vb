@@ -317,8 +317,43 @@ Namespace Global.mshtml
         End Property
     End Class
 
-    Public Class HTMLTable
+    ''' <summary>What a table and its cells both carry.</summary>
+    Public MustInherit Class HTMLTablePart
         Inherits HTMLGenericElement
+        Friend Sub New(node As IElement)
+            MyBase.New(node)
+        End Sub
+
+        Public Property width As Object
+            Get
+                Return Attr("width")
+            End Get
+            Set(value As Object)
+                SetAttr("width", value)
+            End Set
+        End Property
+
+        Public Property align As String
+            Get
+                Return Attr("align")
+            End Get
+            Set(value As String)
+                SetAttr("align", value)
+            End Set
+        End Property
+
+        Public Property bgColor As Object
+            Get
+                Return Attr("bgcolor")
+            End Get
+            Set(value As Object)
+                SetAttr("bgcolor", value)
+            End Set
+        End Property
+    End Class
+
+    Public Class HTMLTable
+        Inherits HTMLTablePart
         Friend Sub New(node As IElement)
             MyBase.New(node)
         End Sub
@@ -358,24 +393,6 @@ Namespace Global.mshtml
             End Set
         End Property
 
-        Public Property bgColor As Object
-            Get
-                Return Attr("bgcolor")
-            End Get
-            Set(value As Object)
-                SetAttr("bgcolor", value)
-            End Set
-        End Property
-
-        Public Property align As String
-            Get
-                Return Attr("align")
-            End Get
-            Set(value As String)
-                SetAttr("align", value)
-            End Set
-        End Property
-
         Public Property cellPadding As Object
             Get
                 Return Attr("cellpadding")
@@ -391,15 +408,6 @@ Namespace Global.mshtml
             End Get
             Set(value As Object)
                 SetAttr("cellspacing", value)
-            End Set
-        End Property
-
-        Public Property width As Object
-            Get
-                Return Attr("width")
-            End Get
-            Set(value As Object)
-                SetAttr("width", value)
             End Set
         End Property
     End Class
@@ -426,7 +434,7 @@ Namespace Global.mshtml
     End Class
 
     Public Class HTMLTableCell
-        Inherits HTMLGenericElement
+        Inherits HTMLTablePart
         Friend Sub New(node As IElement)
             MyBase.New(node)
         End Sub
@@ -435,24 +443,6 @@ Namespace Global.mshtml
             Get
                 Return DirectCast(Node, IHtmlTableCellElement).Index
             End Get
-        End Property
-
-        Public Property width As Object
-            Get
-                Return Attr("width")
-            End Get
-            Set(value As Object)
-                SetAttr("width", value)
-            End Set
-        End Property
-
-        Public Property align As String
-            Get
-                Return Attr("align")
-            End Get
-            Set(value As String)
-                SetAttr("align", value)
-            End Set
         End Property
 
         Public Property vAlign As String
@@ -464,14 +454,6 @@ Namespace Global.mshtml
             End Set
         End Property
 
-        Public Property bgColor As Object
-            Get
-                Return Attr("bgcolor")
-            End Get
-            Set(value As Object)
-                SetAttr("bgcolor", value)
-            End Set
-        End Property
     End Class
 
     ''' <summary>
