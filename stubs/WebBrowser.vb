@@ -146,11 +146,25 @@ Namespace Global.System.Windows.Forms
             End Set
         End Property
 
+        ''' <summary>
+        ''' As in IE: block elements and BR end their line, a paragraph with a blank line; line breaks
+        ''' at the very end are left off.
+        ''' </summary>
         Public ReadOnly Property InnerText As String
             Get
-                Return Node.TextContent
+                Return TextOf(Node).TrimEnd(vbCr, vbLf)
             End Get
         End Property
+
+        Private Shared Function TextOf(node As INode) As String
+            If node.NodeType = NodeType.Text Then Return node.TextContent
+            Dim text = String.Concat(node.ChildNodes.Select(AddressOf TextOf))
+            Select Case node.NodeName
+                Case "P" : Return text & vbCrLf & vbCrLf
+                Case "BR", "DIV", "LI", "TR", "H1", "H2", "H3", "H4", "H5", "H6", "BLOCKQUOTE" : Return text & vbCrLf
+            End Select
+            Return text
+        End Function
 
         Public Property OuterHtml As String
             Get

@@ -179,10 +179,10 @@ Public Class MailEditorTests
         Dim frm = OpenEditor("<P>Hallo</P>")
         frm.TabControl1.SelectedIndex = 1
         Assert.Equal("<P>Hallo</P>", frm.TextBox1.Text)
-        frm.TextBox1.Text = "<P>Neu <A href=""http://example.org/"">Seite</A></P>"
+        frm.TextBox1.Text = "<P>Neu</P><P>Die <A href=""http://example.org/"">Seite</A><BR>Ende</P>"
         frm.TabControl1.SelectedIndex = 2
-        Assert.Equal("<P>Neu <A href=""http://example.org/"">Seite</A></P>", Body(frm))
-        Assert.Equal("Neu Seite" & vbCrLf & vbCrLf & "Alle Links:" & vbCrLf & "Seite (Link:http://example.org/)" & vbCrLf, frm.TextBox3.Text)
+        Assert.Equal("<P>Neu</P><P>Die <A href=""http://example.org/"">Seite</A><BR>Ende</P>", Body(frm))
+        Assert.Equal("Neu" & vbCrLf & vbCrLf & "Die Seite" & vbCrLf & "Ende" & vbCrLf & vbCrLf & "Alle Links:" & vbCrLf & "Seite (Link:http://example.org/)" & vbCrLf, frm.TextBox3.Text)
         frm.Close()
     End Sub
 
