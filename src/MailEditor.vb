@@ -65,9 +65,9 @@ Public Class MailEditor
             ' a page twice. The removed page object is kept and inserted again with its content.
             If value <> _EnableHTML Then
                 If value Then
-                    TabControl1.TabPages.Insert(1, TmpTabpage2)
+                    TabControl1.TabPages.Insert(If(_EnablePreview, 1, 0), TmpTabpage2)
                 Else
-                    TmpTabpage2 = TabControl1.TabPages(1)
+                    TmpTabpage2 = TabPage2
                     TabControl1.TabPages.Remove(TabPage2)
                 End If
                 _EnableHTML = value
@@ -85,7 +85,7 @@ Public Class MailEditor
                 If value Then
                     TabControl1.TabPages.Insert(0, TmpTabpage1)
                 Else
-                    TmpTabpage1 = TabControl1.TabPages(0)
+                    TmpTabpage1 = TabPage1
                     TabControl1.TabPages.Remove(TabPage1)
                 End If
                 _EnablePreview = value
@@ -101,9 +101,9 @@ Public Class MailEditor
         Set(value As Boolean)
             If value <> _EnableText Then
                 If value Then
-                    TabControl1.TabPages.Insert(2, TmpTabpage3)
+                    TabControl1.TabPages.Insert(TabControl1.TabPages.Count, TmpTabpage3)
                 Else
-                    TmpTabpage3 = TabControl1.TabPages(2)
+                    TmpTabpage3 = TabPage3
                     TabControl1.TabPages.Remove(TabPage3)
                 End If
                 _EnableText = value
@@ -313,9 +313,9 @@ Public Class MailEditor
         WebBrowser1.ActiveXInstance.document.designmode = "On"
 
         ' Keeps the three page objects so the Enable setters can put the same pages back.
-        TmpTabpage3 = TabControl1.TabPages.Item(2)
-        TmpTabpage2 = TabControl1.TabPages.Item(1)
-        TmpTabpage1 = TabControl1.TabPages.Item(0)
+        TmpTabpage3 = TabPage3
+        TmpTabpage2 = TabPage2
+        TmpTabpage1 = TabPage1
 
         Connect()
         If dbConn IsNot Nothing Then

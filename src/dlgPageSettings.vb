@@ -34,7 +34,7 @@ Public Class dlgPageSettings
                 txtDelay.Text = s.Split(";"c)(0)
                 ' Text after the first "=" with quotes removed: "5;url='a.htm'" gives delay "5"
                 ' and target "a.htm".
-                txtURL.Text = s.Split("="c)(1).Replace(Chr(34), "")
+                txtURL.Text = s.Split({"="c}, 2)(1).Replace(Chr(34), "")
                 txtURL.Text = txtURL.Text.Replace("'", "")
             End If
         End If
@@ -80,7 +80,7 @@ Public Class dlgPageSettings
             Dim oElement As HtmlElement
             oElement = frm.WebBrowser1.Document.CreateElement("meta")
             oElement.DomElement.SetAttribute("http-equiv", "refresh")
-            oElement.DomElement.SetAttribute("content", "5" & ";url=" & txtURL.Text)
+            oElement.DomElement.SetAttribute("content", txtDelay.Text & ";url=" & txtURL.Text)
             frm.WebBrowser1.Document.GetElementsByTagName("head")(0).AppendChild(oElement)
         End If
 

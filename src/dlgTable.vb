@@ -8,7 +8,7 @@ Friend Class dlgTable
         Dim i2 As Double
         Dim NewRow As HTMLTableRow
 
-        ' New rows are appended at the end and get the requested column count, so this runs before
+        ' New rows are appended at the end and get the requested column count, so this runs after
         ' the column check in ElemTable.
         For i = pTable.rows.length To Val(txtRows.Text) - 1
             NewRow = pTable.insertRow(-1)
@@ -38,7 +38,7 @@ Friend Class dlgTable
         For i = Val(txtColumns.Text) To iColCount - 1
             For Each MyRow In pTable.rows
                 ' Removes the last cell of each row.
-                MyRow.deleteCell(pTable.cells.length / pTable.rows.length - 1)
+                MyRow.deleteCell(MyRow.cells.length - 1)
             Next
         Next
     End Sub
@@ -94,8 +94,8 @@ Friend Class dlgTable
                     .width = ""
                 End If
 
-                If Val(txtRows.Text) <> pTable.rows.length Then ChangeRows()
                 If Val(txtColumns.Text) <> pTable.cells.length / pTable.rows.length Then ChangeCols()
+                If Val(txtRows.Text) <> pTable.rows.length Then ChangeRows()
             End With
             Return pTable
         End Get

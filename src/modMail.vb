@@ -517,8 +517,8 @@ Module modMail
 
 
                 Do While (cl1 < op1 And p2 <= Len(o))
-                    If Mid(o, p2, 2) = ">>" Then cl1 = cl1 + 1
-                    If Mid(o, p2, 2) = "<<" Then op1 = op1 + 1
+                    If Mid(o, p2, 2) = ">>" Then cl1 = cl1 + 1 : If cl1 < op1 Then p2 = p2 + 1
+                    If Mid(o, p2, 2) = "<<" Then op1 = op1 + 1 : p2 = p2 + 1
                     p2 = p2 + 1
                 Loop
 

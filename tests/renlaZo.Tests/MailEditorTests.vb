@@ -122,6 +122,26 @@ Public Class MailEditorTests
     End Sub
 
     <Fact>
+    Public Sub TableDialog_TakesEachRowsLastCellAndKeepsRowsEven()
+        Dim rows = Enumerable.Range(0, 4).Select(Function(r) "<TR>" & String.Concat(Enumerable.Range(1, 3).Select(Function(c) "<TD>" & (r * 3 + c) & "</TD>")) & "</TR>")
+        Dim frm = OpenEditor("<TABLE><TBODY>" & String.Concat(rows) & "</TBODY></TABLE>")
+        Dim cells = Function() frm.WebBrowser1.Document.GetElementsByTagName("TR").Cast(Of Object).Select(Function(tr) CStr(tr.InnerHtml).Replace("<TD>", "").Replace("</TD>", ","))
+        For Each size In {({"4", "2"}), ({"5", "3"})}
+            SelectTag(frm, "TABLE", asControl:=True)
+            OnNextDialog(Sub(f)
+                             Dim dlg = DirectCast(f, renlaZo.dlgTable)
+                             dlg.txtRows.Text = size(0)
+                             dlg.txtColumns.Text = size(1)
+                             dlg.cmdOK.PerformClick()
+                         End Sub)
+            ClickItem(frm.PropertiesToolStripButton2)
+            If size(1) = "2" Then Assert.Equal({"1,2,", "4,5,", "7,8,", "10,11,"}, cells())
+        Next
+        Assert.Equal({"1,2,,", "4,5,,", "7,8,,", "10,11,,", ",,,"}, cells())
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub Image_InsertsFromFileAndEditsItsProperties()
         Dim pic = Picture(40, 20)
         Dim frm = OpenEditor("")
@@ -193,13 +213,14 @@ Public Class MailEditorTests
                          Dim dlg = DirectCast(f, renlaZo.dlgPageSettings)
                          dlg.txtWidth.Text = "80"
                          dlg.txtTitle.Text = "Rundbrief"
-                         dlg.txtURL.Text = "http://example.org/"
+                         dlg.txtDelay.Text = "30"
+                         dlg.txtURL.Text = "http://example.net/mai.htm?ausgabe=5"
                          dlg.cmdOK.PerformClick()
                      End Sub)
         ClickItem(frm.SystemSettingsToolStripButton2)
         Assert.Equal("<DIV id=PageSetup style=""width: 80%""><P>Text</P></DIV>", Body(frm))
         Assert.Equal("Rundbrief", frm.WebBrowser1.Document.Title)
-        Assert.Contains("<META http-equiv=refresh content=""5;url=http://example.org/"">", frm.WebBrowser1.DocumentText)
+        Assert.Contains("<META http-equiv=refresh content=""30;url=http://example.net/mai.htm?ausgabe=5"">", frm.WebBrowser1.DocumentText)
 
         Dim shown As String = ""
         OnNextDialog(Sub(f)
@@ -209,8 +230,8 @@ Public Class MailEditorTests
                          dlg.cmdOK.PerformClick()
                      End Sub)
         ClickItem(frm.SystemSettingsToolStripButton2)
-        Assert.Equal("80% 5 http://example.org/", shown)
-        Assert.Contains("content=""10;url=http://example.org/""", frm.WebBrowser1.DocumentText)
+        Assert.Equal("80% 30 http://example.net/mai.htm?ausgabe=5", shown)
+        Assert.Contains("content=""10;url=http://example.net/mai.htm?ausgabe=5""", frm.WebBrowser1.DocumentText)
         frm.Close()
     End Sub
 
@@ -407,18 +428,25 @@ Public Class MailEditorTests
 
     <Fact>
     Public Sub HostApi_PropertiesTabsAndContacts()
-        Dim frm = OpenEditor("<P>Hallo</P>")
+        Dim frm As New renlaZo.MailEditor With {.EnableText = False}
+        frm.Show()
+        Dim pages = Function() frm.TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text)
+        Assert.Equal({"Vorschau", "HTML"}, pages())
+        Assert.Same(frm.WebBrowser1, frm.wb_)
         frm.MailTo = "a@example.org"
         frm.CC = "b@example.org"
         frm.BCC = "c@example.org"
         frm.Subject = "Betreff"
         frm.From = "d@example.org"
         Assert.Equal({"a@example.org", "b@example.org", "c@example.org", "Betreff", "d@example.org"}, {frm.txtTo.Text, frm.txtCC.Text, frm.txtBCC.Text, frm.txtSubject.Text, frm.txtVon.Text})
+        frm.EnablePreview = False
         frm.EnableHTML = False
         frm.EnableHTML = False
-        Assert.Equal({"Vorschau", "Nur-Text"}, frm.TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+        frm.EnableText = True
+        Assert.Equal({"Nur-Text"}, pages())
         frm.EnableHTML = True
-        Assert.Equal({"Vorschau", "HTML", "Nur-Text"}, frm.TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+        frm.EnablePreview = True
+        Assert.Equal({"Vorschau", "HTML", "Nur-Text"}, pages())
         frm.EnableSave = False
         Assert.False(frm.SpeichernToolStripButton.Visible)
         frm.ConfigFile = "x.config"

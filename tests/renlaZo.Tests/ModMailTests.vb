@@ -165,7 +165,11 @@ Public Class ModMailTests
 
     <Fact>
     Public Sub ParseMail_FillsNestedPlaceholdersAndDropsUnknownOnes()
-        Assert.Equal("Hallo Erika, !", parseMail("Hallo <<<<Typ>>>>, <<Fehlt>>!", Contact()))
+        Dim c = Contact()
+        Assert.Equal("Hallo Erika, !", parseMail("Hallo <<<<Typ>>>>, <<Fehlt>>!", c))
+        c.Fields("Sprache") = "DE"
+        c.Fields("GrussDE") = "Guten Tag"
+        Assert.Equal("Guten Tag, Erika", parseMail("<<Gruss<<Sprache>>>>, <<Name>>", c))
     End Sub
 
     <Fact>
