@@ -229,7 +229,7 @@ Module modMail
 
             Dim entry As IPHostEntry = Dns.GetHostEntry(smtpServeraddress)
             Dim ep As New IPEndPoint(entry.AddressList(0), port)
-            Dim soc As New Socket(ep.AddressFamily, SocketType.Stream, ProtocolType.Tcp)
+            Using soc As New Socket(ep.AddressFamily, SocketType.Stream, ProtocolType.Tcp)
 
             Call soc.Connect(ep)
 
@@ -246,6 +246,7 @@ Module modMail
 
                 Return False
             End If
+            End Using
 
         Catch ex As Exception
 
@@ -603,7 +604,7 @@ Module modMail
         While htmlB.Contains("data:image")
             ind1 = htmlB.IndexOf("data:image")
             ' The URI is taken to end at the next double quote, so images must sit in
-            ' double-quoted attributes.
+            ' double-quoted attributes. Without a later quote the rest is left as it is.
             ind2 = htmlB.IndexOf("""", ind1)
             If ind2 > ind1 Then
 
@@ -624,6 +625,8 @@ Module modMail
                 cLinked.Add(lr)
                 i += 1
 
+            Else
+                Exit While
             End If
 
         End While
@@ -696,7 +699,7 @@ Module modMail
         End If
 
         If frm.TextBox1.Text = "" And frm.TextBox3.Text <> "" Then
-            lRet.Body = frm.TextBox3.Text
+            lRet.Body = ps
             lRet.IsBodyHtml = False
         End If
 
@@ -704,7 +707,7 @@ Module modMail
         ' images turned into linked resources.
         If frm.TextBox1.Text <> "" Then
 
-            lRet.Body = frm.TextBox3.Text
+            lRet.Body = ps
             lRet.IsBodyHtml = False
 
             Dim v As System.Net.Mail.AlternateView = modMail.ConvertImagesToLinkedResources(hs)
@@ -751,8 +754,9 @@ Module modMail
         If Not (AuthPassword Is Nothing) And Not (AuthUsername Is Nothing) Then
 
 
-            ' This sets TLS for the whole process, not just for this client.
-            Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls
+            ' This leaves the TLS version to the system, for the whole process, not just for this
+            ' client.
+            Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.SystemDefault
 
             Dim cred As New Net.NetworkCredential(AuthUsername, AuthPassword)
             y.Credentials = cred
@@ -778,6 +782,7 @@ Module modMail
         ' This Bitmap keeps its file open until it is disposed, so SaveTo must be a different
         ' path.
         Dim originalImage As New Bitmap(modDatabase.URLDecode(LoadFrom))
+        Try
 
         If preserveAspectRatio Then
             Dim originalWidth As Integer = originalImage.Width
@@ -802,7 +807,9 @@ Module modMail
         ' save.
         newImage.Save(SaveTo, originalImage.RawFormat)
         newImage.Dispose()
-        originalImage.Dispose()
+        Finally
+            originalImage.Dispose()
+        End Try
 
     End Sub
 

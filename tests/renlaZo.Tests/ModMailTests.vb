@@ -104,6 +104,9 @@ Public Class ModMailTests
         Assert.Equal("image1", view.LinkedResources.Single.ContentId)
         Assert.Contains("src=""cid:image1""", New StreamReader(view.ContentStream).ReadToEnd)
         Assert.Single(m.Attachments)
+        frm.TextBox3.Text = "Hallo <<Name>>"
+        Assert.Equal("Hallo Erika", CreateMailMessageFromForm(frm, Contact()).Body)
+        Assert.True(Tasks.Task.Run(Function() ConvertImagesToLinkedResources("<P>Bilder als data:image</P>")).Wait(5000))
         frm.Close()
     End Sub
 
@@ -120,6 +123,7 @@ Public Class ModMailTests
         server = New SmtpListener
         Assert.ThrowsAny(Of Exception)(Sub() SendMail(CreateMailMessageFromForm(frm), "127.0.0.1", server.Port, True, "user", "secret"))
         Assert.Contains("STARTTLS", server.Finish)
+        Assert.Equal(SecurityProtocolType.SystemDefault, ServicePointManager.SecurityProtocol)
         frm.Close()
     End Sub
 
