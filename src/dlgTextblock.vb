@@ -106,10 +106,12 @@ Friend Class dlgTextblock
         dbComm.Parameters.AddWithValue("?", sTyp)
         dbComm.Parameters.AddWithValue("?", sVerweis)
         dbReader = dbComm.ExecuteReader
-        dbReader.Read()
-        ' GetString requires both columns to hold non-null text in a row that was actually read.
+        ' GetString requires both columns to hold non-null text; a missing row leaves both texts.
+        If dbReader.Read() Then
         txtText.Text = dbReader.GetString(0)
         txtHTML.Text = dbReader.GetString(1)
+        End If
+        dbReader.Close()
 
         ' Typ is set first. If it matches a list entry, the index change refills cmbVerweis, so
         ' Verweis is set afterwards to keep it.
@@ -147,6 +149,7 @@ Friend Class dlgTextblock
             ' The entry format here is what ShowBaustein and Button2_Click split apart again.
             lstTexte.Items.Add(dbReader("Typ") & " " & dbReader("Verweis"))
         Loop
+        dbReader.Close()
     End Sub
 
     Public Sub FillBausteinList()
@@ -178,6 +181,7 @@ Friend Class dlgTextblock
         Do While dbReader.Read
             lstBausteine.Items.Add(dbReader(0))
         Loop
+        dbReader.Close()
     End Sub
 
     Public Sub FillVerweisList()
@@ -209,6 +213,7 @@ Friend Class dlgTextblock
         Do While dbReader.Read
             cmbVerweis.Items.Add(dbReader(0))
         Loop
+        dbReader.Close()
     End Sub
 
 
@@ -240,6 +245,7 @@ Friend Class dlgTextblock
         Do While dbReader.Read
             lst.Items.Add(dbReader(0))
         Loop
+        dbReader.Close()
     End Sub
 
 

@@ -48,6 +48,9 @@ Public Class TextblockTests
         OnNextDialog(Press("Yes"))
         dlg.Button2.PerformClick()
         Assert.Equal({"AB 200"}, Items(dlg.lstTexte))
+        Execute(db, "DELETE FROM Mailbausteine")
+        dlg.lstTexte.SelectedIndex = 0
+        Assert.Equal("Text", dlg.txtText.Text)
         dlg.Close()
     End Sub
 
