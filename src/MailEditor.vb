@@ -199,6 +199,7 @@ Public Class MailEditor
         Do While Reader.Read() = True
             lstTextblocks.Items.Add(Reader(0))
         Loop
+        Reader.Close()
 
     End Sub
     Public Sub FillFieldList()
@@ -440,15 +441,16 @@ Public Class MailEditor
 
                 ' When the value is DBNull, the dialog keeps its previous colour.
                 If Not ocurrentColor.Equals(DBNull.Value) Then
-                    ColorDialog1.Color = Color.FromArgb(CInt(ocurrentColor))
+                    ColorDialog1.Color = ColorTranslator.FromWin32(CInt(ocurrentColor))
                 End If
 
-                ColorDialog1.ShowDialog()
+                If ColorDialog1.ShowDialog() = DialogResult.OK Then
                 ' ToHtml gives a name or a hex value, e.g. Color.Red -> "Red" and FromArgb(255, 0,
                 ' 128) -> "#FF0080".
                 Dim mySelectedColor As String = ColorTranslator.ToHtml(ColorDialog1.Color)
 
                 WebBrowser1.Document.ExecCommand("ForeColor", False, mySelectedColor)
+                End If
 
             Case "InsertField"
 
@@ -533,6 +535,7 @@ Public Class MailEditor
             Case "FontDecrease"
                 Dim otext As IHTMLTxtRange = WebBrowser1.Document.DomDocument.Selection.CreateRange
                 Dim FontSize As Integer = Val(otext.queryCommandValue("FontSize") & "")
+                If FontSize = 0 Then FontSize = 3
                 ' Decreasing stops at size 1.
                 If FontSize > 1 Then FontSize -= 1
                 otext.execCommand("FontSize", False, FontSize)
@@ -730,7 +733,7 @@ Public Class MailEditor
                     If InStr(1, aListe, cont.Fields("NummerTyp" & i), vbTextCompare) > 0 Then
                         Dim strnummer As String = cont.Fields("Nummer" & i)
                         If strnummer <> "" Then
-                            If Not sMailAdressen.Contains(strnummer & "; ") Then
+                            If Not ("; " & sMailAdressen).Contains("; " & strnummer & "; ") Then
                                 If IsValidEmailFormat(strnummer) Then
                                     sMailAdressen &= strnummer & "; "
                                 Else
@@ -825,6 +828,8 @@ Public Class MailEditor
                 If .ShowDialog = DialogResult.OK Then
                     fName = .FileName
                     .Dispose()
+                Else
+                    fName = ""
                 End If
             End With
         End If

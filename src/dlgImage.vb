@@ -82,14 +82,14 @@ Friend Class dlgImage
             pImage = NewImage
             cmbHeightUnit.Text = "Pixel"
             ' InStr returns the position of the match, so any position above zero counts as True.
-            If InStr(pImage.height, "%") Then cmbHeightUnit.Text = "Prozent"
-            txtHeight.Text = Replace(pImage.height, "%", "")
+            If InStr(pImage.style.height, "%") Then cmbHeightUnit.Text = "Prozent"
+            txtHeight.Text = Replace(pImage.style.height, "%", "")
             ' An empty height switches to automatic, and the CheckedChanged handler then disables
             ' the height input.
             If txtHeight.Text = "" Then chkAutoHeight.Checked = True
             cmbWidthUnit.Text = "Pixel"
-            If InStr(pImage.clientWidth, "%") Then cmbWidthUnit.Text = "Prozent"
-            txtWidth.Text = Replace(pImage.clientWidth, "%", "")
+            If InStr(pImage.style.width, "%") Then cmbWidthUnit.Text = "Prozent"
+            txtWidth.Text = Replace(pImage.style.width, "%", "")
             If txtWidth.Text = "" Then chkAutoWidth.Checked = True
             txtAlt.Text = pImage.alt
             txtSrc.Text = pImage.src
@@ -164,7 +164,7 @@ Friend Class dlgImage
             txtSrc.Text = OpenFileDialog1.FileName
             ' A GUID without dashes plus the picked file's extension gives a unique temp name,
             ' e.g. "cat.jpg" gives 32 hex digits plus ".jpg".
-            u = System.Guid.NewGuid.ToString().Replace("-", "") & txtSrc.Text.Substring(txtSrc.Text.LastIndexOf("."))
+            u = System.Guid.NewGuid.ToString().Replace("-", "") & IO.Path.GetExtension(txtSrc.Text)
             Dim tmpDir As String = System.IO.Path.GetTempPath
             u = tmpDir & u
             If Dir(u) <> "" Then Kill(u)

@@ -84,13 +84,12 @@ Public Class dlgImageInsert
             OpenFileDialog1.FileName = ""
             OpenFileDialog1.Filter = "JPG|*.jpg|GIF|*.gif|Bitmap|*.bmp|PNG|*.png|Alle|*.*"
             OpenFileDialog1.FileName = GetSetting("SolvaTor", "Webeditor", "LastImagePath", "")
-            OpenFileDialog1.ShowDialog(Me)
-            If OpenFileDialog1.FileName <> "" Then
+            If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK And OpenFileDialog1.FileName <> "" Then
                 Filename = OpenFileDialog1.FileName
                 ' A hyphen-free GUID plus the original extension gives a unique temp name, e.g. 32
                 ' hex characters followed by ".png".
                 Dim destName As String = System.Guid.NewGuid.ToString.Replace("-", "")
-                destName = destName & Filename.Substring(Filename.LastIndexOf("."))
+                destName = destName & System.IO.Path.GetExtension(Filename)
                 Dim path As String = System.IO.Path.GetTempPath()
                 destName = path & destName
                 If Dir(destName) <> "" Then

@@ -21,9 +21,9 @@ Public Class dlgSelectEMail
         ct = ""
         For Each type In types
             ' Duplicates are skipped ignoring case, matched against the entries already added.
-            If InStr(1, ct, type & ";", vbTextCompare) = 0 Then
+            If InStr(1, ct, ";" & type & ";", vbTextCompare) = 0 Then
                 Me.ListBox1.Items.Add(Trim(type))
-                ct = ct & type & ";"
+                ct = ct & ";" & type & ";"
             End If
         Next
     End Sub

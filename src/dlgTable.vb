@@ -77,11 +77,12 @@ Friend Class dlgTable
                 .cellPadding = txtCellpadding.Text
                 .cellSpacing = txtCellspacing.Text
                 Dim ws As String = txtWidth.Text
-                ' A "%" typed into the field is dropped; the unit comes from cmbWidthUnit only.
-                ws = Replace(ws, "%", "")
+                ' A "%" or "px" typed into the field is dropped; the unit comes from cmbWidthUnit
+                ' only.
+                ws = Replace(Replace(ws, "%", ""), "px", "")
                 If ws <> "" Then
                     ' A negative width becomes 1.
-                    If ws < 0 Then ws = 1
+                    If Val(ws) < 0 Then ws = 1
                     If cmbWidthUnit.Text = "Prozent" Then
                         .width = ws + "%"
                         .style.width = ws + "%"
@@ -174,7 +175,10 @@ Friend Class dlgTable
     End Sub
 
     Private Sub cmdColor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdColor.Click
-        ColorDialog1.Color = ColorTranslator.FromHtml(txtBackcolor.Text)
+        Try
+            ColorDialog1.Color = ColorTranslator.FromHtml(txtBackcolor.Text)
+        Catch ex As Exception
+        End Try
         If ColorDialog1.ShowDialog = DialogResult.OK Then
             txtBackcolor.Text = ColorTranslator.ToHtml(ColorDialog1.Color)
         End If

@@ -46,7 +46,7 @@ Friend Class dlgTableCell
         ' Every row's cell at the edited cell's cellIndex gets the new width, so pTable must be
         ' set before the getter runs.
         For Each elem In pTable.rows
-            elem.cells.item(pTableCell.cellIndex).width = pTableCell.width
+            If elem.cells.length > pTableCell.cellIndex Then elem.cells.item(pTableCell.cellIndex).width = pTableCell.width
         Next elem
     End Sub
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
@@ -61,7 +61,10 @@ Friend Class dlgTableCell
     End Sub
 
     Private Sub cmdColor_Click(sender As Object, e As EventArgs) Handles cmdColor.Click
-        ColorDialog1.Color = ColorTranslator.FromHtml(txtBackcolor.Text)
+        Try
+            ColorDialog1.Color = ColorTranslator.FromHtml(txtBackcolor.Text)
+        Catch ex As Exception
+        End Try
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' ToHtml gives a color name or hex code, e.g. RGB 255,0,128 becomes "#FF0080".
             txtBackcolor.Text = ColorTranslator.ToHtml(ColorDialog1.Color)

@@ -54,6 +54,11 @@ Public Class MailEditorTests
         OnNextDialog(Sub(f) ClickButton(f, "OK"))
         ClickItem(frm.ColorToolStripButton3)
         Assert.Equal("<P><FONT size=4 face=Times color=Black>Hallo</FONT></P>", Body(frm))
+        frm.WebBrowser1.Document.Body.InnerHtml = "<P><FONT color=#ff8000>Orange</FONT></P>"
+        SelectTag(frm, "FONT")
+        OnNextDialog(Sub(f) ClickButton(f, "OK"))
+        ClickItem(frm.ColorToolStripButton3)
+        Assert.Equal("<P><FONT color=#FF8000>Orange</FONT></P>", Body(frm))
         frm.Close()
     End Sub
 
@@ -142,6 +147,38 @@ Public Class MailEditorTests
     End Sub
 
     <Fact>
+    Public Sub TableDialogs_BearShortRowsWidthsWithUnitAndBadColours()
+        Dim frm = OpenEditor("<TABLE><TBODY><TR><TD>e</TD></TR></TBODY></TABLE><TABLE><TBODY><TR><TD colspan=2>a</TD></TR><TR><TD>b</TD><TD>c</TD></TR></TBODY></TABLE>")
+        SelectTag(frm, "TABLE", asControl:=True)
+        OnNextDialog(Sub(f)
+                         Dim dlg = DirectCast(f, renlaZo.dlgTable)
+                         dlg.txtWidth.Text = "300px"
+                         dlg.cmbWidthUnit.Text = "Pixel"
+                         dlg.cmdOK.PerformClick()
+                     End Sub)
+        ClickItem(frm.PropertiesToolStripButton2)
+        SelectTag(frm, "TD", 3)
+        OnNextDialog(Sub(f)
+                         Dim dlg = DirectCast(f, renlaZo.dlgTableCell)
+                         dlg.txtWidth.Text = "40%"
+                         dlg.cmdOK.PerformClick()
+                     End Sub)
+        ClickItem(frm.PropertiesToolStripButton2)
+        Assert.Equal("<TABLE width=300px style=""width: 300px""><TBODY><TR><TD>e</TD></TR></TBODY></TABLE><TABLE><TBODY><TR><TD colspan=2>a</TD></TR><TR><TD>b</TD><TD width=40%>c</TD></TR></TBODY></TABLE>", Body(frm))
+        frm.Close()
+
+        For Each dlg As Form In {New renlaZo.dlgTable, New renlaZo.dlgTableCell}
+            dlg.Show()
+            Dim box = AllControls(dlg).First(Function(c) c.Name = "txtBackcolor")
+            box.Text = "hell"
+            OnNextDialog(Sub(f) ClickButton(f, "Cancel"))
+            DirectCast(AllControls(dlg).First(Function(c) c.Name = "cmdColor"), Button).PerformClick()
+            Assert.Equal("hell", box.Text)
+            dlg.Close()
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Image_InsertsFromFileAndEditsItsProperties()
         Dim pic = Picture(40, 20)
         Dim frm = OpenEditor("")
@@ -156,19 +193,36 @@ Public Class MailEditorTests
         Assert.True(File.Exists(copy))
         Assert.Equal("<IMG src=""" & copy & """ border=0>", Body(frm))
 
-        SelectTag(frm, "IMG", asControl:=True)
-        Dim shown As String = ""
+        SelectTag(frm, Nothing)
+        Dim picked As String = Nothing
         OnNextDialog(Sub(f)
-                         Dim dlg = DirectCast(f, renlaZo.dlgImage)
-                         shown = dlg.txtWidth.Text & "x" & dlg.txtHeight.Text
-                         dlg.txtAlt.Text = "Logo"
-                         dlg.txtWidth.Text = "80"
-                         dlg.cmbFloat.Text = "links"
-                         dlg.cmdOK.PerformClick()
+                         Dim dlg = DirectCast(f, renlaZo.dlgImageInsert)
+                         OnNextDialog(Sub(d) ClickButton(d, "Cancel"))
+                         dlg.cmdSelectFile.PerformClick()
+                         picked = dlg.cmbImage.Text
+                         dlg.Close()
                      End Sub)
-        ClickItem(frm.PropertiesToolStripButton2)
-        Assert.Equal("40x20", shown)
-        Assert.Equal("<IMG src=""file:///" & copy & """ border=0 style=""width: 80; height: 20; float: right"" alt=Logo>", Body(frm))
+        ClickItem(frm.ImageToolStripButton2)
+        Assert.Equal("", picked)
+        Assert.Single(frm.TempFiles)
+
+        Dim shown As New List(Of String)
+        For Each unit In {"Pixel", "Prozent", "Prozent"}
+            SelectTag(frm, "IMG", asControl:=True)
+            OnNextDialog(Sub(f)
+                             Dim dlg = DirectCast(f, renlaZo.dlgImage)
+                             shown.Add(dlg.txtWidth.Text & dlg.cmbWidthUnit.Text & " " & dlg.chkAutoWidth.Checked & " " & dlg.chkAutoHeight.Checked)
+                             dlg.txtAlt.Text = "Logo"
+                             dlg.chkAutoWidth.Checked = False
+                             dlg.txtWidth.Text = "80"
+                             dlg.cmbWidthUnit.Text = unit
+                             dlg.cmbFloat.Text = "links"
+                             dlg.cmdOK.PerformClick()
+                         End Sub)
+            ClickItem(frm.PropertiesToolStripButton2)
+        Next
+        Assert.Equal({"Pixel True True", "80Pixel False True", "80Prozent False True"}, shown)
+        Assert.Equal("<IMG src=""file:///" & copy & """ border=0 style=""width: 80%; float: right"" alt=Logo>", Body(frm))
         frm.Close()
         Assert.False(File.Exists(copy))
     End Sub
@@ -232,6 +286,15 @@ Public Class MailEditorTests
         ClickItem(frm.SystemSettingsToolStripButton2)
         Assert.Equal("80% 30 http://example.net/mai.htm?ausgabe=5", shown)
         Assert.Contains("content=""10;url=http://example.net/mai.htm?ausgabe=5""", frm.WebBrowser1.DocumentText)
+
+        frm.WebBrowser1.Document.GetElementsByTagName("meta")(0).SetAttribute("content", "5;")
+        OnNextDialog(Sub(f)
+                         Dim dlg = DirectCast(f, renlaZo.dlgPageSettings)
+                         shown = dlg.txtDelay.Text & " " & dlg.txtURL.Text
+                         dlg.Close()
+                     End Sub)
+        ClickItem(frm.SystemSettingsToolStripButton2)
+        Assert.Equal("5 ", shown)
         frm.Close()
     End Sub
 
@@ -264,6 +327,9 @@ Public Class MailEditorTests
     <Fact>
     Public Sub Recipients_FromTheContactsOfTheChosenType()
         Dim frm = EditorWithContacts()
+        Dim c = frm.AddContact("Rika")
+        c.Fields("NummerTyp1") = "Mail"
+        c.Fields("Nummer1") = "rika@example.org"
         Dim offered As String() = Nothing
         OnNextDialog(Sub(f)
                          Dim dlg = DirectCast(f, renlaZo.dlgSelectEMail)
@@ -272,8 +338,8 @@ Public Class MailEditorTests
                          dlg.Close()
                      End Sub)
         frm.cmdTo.PerformClick()
-        Assert.Equal({"E-Mail"}, offered)
-        Assert.Equal("erika@example.org; max@example.org;", frm.txtTo.Text)
+        Assert.Equal({"E-Mail", "Mail"}, offered)
+        Assert.Equal("erika@example.org; max@example.org; rika@example.org;", frm.txtTo.Text)
         frm.Close()
     End Sub
 
@@ -374,6 +440,10 @@ Public Class MailEditorTests
 
         loaded.txtSubject.Text = "Geändert"
         ClickItem(loaded.SpeichernToolStripButton)
+        Assert.Contains("Subject=Geändert" & vbCrLf, File.ReadAllText(file1))
+        loaded.txtSubject.Text = "Verworfen"
+        OnNextDialog(Sub(f) ClickButton(f, "Cancel"))
+        loaded.SpeichernUnterToolStripMenuItem.PerformClick()
         Assert.Contains("Subject=Geändert" & vbCrLf, File.ReadAllText(file1))
         loaded.Close()
     End Sub
