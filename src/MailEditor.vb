@@ -283,7 +283,7 @@ Public Class MailEditor
         Return el
     End Function
 
-    Private Sub HTMLEditor_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MailEditor_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         SaveSetting("SolvaTor", "MailEditor", "LastFrom", txtVon.Text)
         ' EditorHTML and EditorText are filled on close so the caller can read them afterwards.
         ' This happens only when a body exists.
@@ -304,7 +304,7 @@ Public Class MailEditor
 
         End Try
     End Sub
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub MailEditor_Load(sender As Object, e As EventArgs) Handles Me.Load
         TempFiles = New List(Of String)
         ' Make the document editable
         oDoc = TryCast(WebBrowser1.Document.DomDocument, IHTMLDocument2)
@@ -602,7 +602,7 @@ Public Class MailEditor
         End If
     End Sub
 
-    Private Sub cmdAddTextblock_Click(sender As Object, e As EventArgs) Handles cmdEditTextblock.Click
+    Private Sub cmdEditTextblock_Click(sender As Object, e As EventArgs) Handles cmdEditTextblock.Click
         Dim dlg As New dlgTextblock()
         dlg.ShowDialog()
         ' FillFieldList appends MAIL_ entries from lstTextblocks, so the text block list must be
@@ -758,7 +758,7 @@ Public Class MailEditor
 
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles cmdTo.Click
+    Private Sub cmdTo_Click(sender As Object, e As EventArgs) Handles cmdTo.Click
         GetMailadresses(txtTo)
 
     End Sub
@@ -771,11 +771,11 @@ Public Class MailEditor
         Contacts = New Microsoft.VisualBasic.Collection
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles cmdCC.Click
+    Private Sub cmdCC_Click(sender As Object, e As EventArgs) Handles cmdCC.Click
         GetMailadresses(txtCC)
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles cmdBCC.Click
+    Private Sub cmdBCC_Click(sender As Object, e As EventArgs) Handles cmdBCC.Click
         GetMailadresses(txtBCC)
     End Sub
     ''' <summary>
@@ -954,7 +954,7 @@ Public Class MailEditor
     Private Function image_onclick(sender As Object, e As EventArgs) As Boolean
         Return True
     End Function
-    Private Sub Button2_Click_2(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim str As String = ""
         For Each c As clsContact In Contacts
             For Each s As KeyValuePair(Of String, String) In c.Fields

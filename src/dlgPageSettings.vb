@@ -40,7 +40,7 @@ Public Class dlgPageSettings
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
 
         If txtWidth.Text <> "" Then
             If cmbUnit.Text = "" Then
