@@ -192,9 +192,9 @@ Public Class MailEditor
         ' The owner, when there is one, is prefixed as owner.Mailbausteine.
         If owner <> "" Then TableName = owner & "." & TableName
         ' DISTINCT lists each Bezeichnung once, even when several rows share it.
-        Dim sSQL As New OleDb.OleDbCommand("Select DISTINCT Bezeichnung FROM " & TableName & " ORDER By Bezeichnung")
-        sSQL.Connection = dbConn
-        Reader = sSQL.ExecuteReader()
+        Dim dbComm As New OleDb.OleDbCommand("Select DISTINCT Bezeichnung FROM " & TableName & " ORDER By Bezeichnung")
+        dbComm.Connection = dbConn
+        Reader = dbComm.ExecuteReader()
         lstTextblocks.Items.Clear()
         Do While Reader.Read() = True
             lstTextblocks.Items.Add(Reader(0))
@@ -206,7 +206,7 @@ Public Class MailEditor
         'Füllt die Liste mit Feldern
         If dbConn Is Nothing Then Exit Sub
         Dim Reader As OleDb.OleDbDataReader
-        Dim sSQL As OleDb.OleDbCommand
+        Dim dbComm As OleDb.OleDbCommand
         Dim mySchema As System.Data.DataTable
         Dim myRow As System.Data.DataRow
         'Datenbankverbindung initialisieren, um Felderliste zu erstellen
@@ -219,10 +219,10 @@ Public Class MailEditor
         tmpConnection = Owner
         If dbConn Is Nothing Then Exit Sub
         If dbConn.State <> ConnectionState.Open Then dbConn.Open()
-        sSQL = New OleDb.OleDbCommand
-        sSQL.Connection = dbConn
-        sSQL.CommandText = "SELECT TOP 1 * FROM " & sOwner & "Adressen" & ""
-        Reader = sSQL.ExecuteReader
+        dbComm = New OleDb.OleDbCommand
+        dbComm.Connection = dbConn
+        dbComm.CommandText = "SELECT TOP 1 * FROM " & sOwner & "Adressen" & ""
+        Reader = dbComm.ExecuteReader
         mySchema = Reader.GetSchemaTable()
         FeldToolStripComboBox1.Items.Clear()
 
@@ -896,7 +896,7 @@ Public Class MailEditor
         'Nun Inhalt in ins Formular übertragen
         If sFileContent <> "" Then
             Dim myLine As String = ""
-            Dim objName, objKey As String
+            Dim sKey, sValue As String
             Dim myPos As Integer
 
             'Formular leeren
@@ -909,28 +909,28 @@ Public Class MailEditor
                 ' line, so values such as HTML attributes may contain further "=" signs.
                 myPos = myLine.IndexOf("=")
                 If myPos >= 0 Then
-                    objName = myLine.Substring(0, myPos).Trim
-                    objKey = myLine.Substring(myPos + 1).Trim
-                    Select Case objName.ToLower
+                    sKey = myLine.Substring(0, myPos).Trim
+                    sValue = myLine.Substring(myPos + 1).Trim
+                    Select Case sKey.ToLower
                         Case "from"
-                            txtVon.Text = objKey
+                            txtVon.Text = sValue
                         ' Recipients stored in a template are not restored, so the fields keep
                         ' their current content.
                         Case "to"
                         Case "cc"
                         Case "bcc"
                         Case "subject"
-                            txtSubject.Text = objKey
+                            txtSubject.Text = sValue
                         Case "textbody"
-                            TextBox3.Text = objKey.Replace("0C0D", vbCrLf)
+                            TextBox3.Text = sValue.Replace("0C0D", vbCrLf)
                         Case "htmlbody"
-                            TextBox1.Text = objKey.Replace("0C0D", vbCrLf)
+                            TextBox1.Text = sValue.Replace("0C0D", vbCrLf)
                             ' The preview is updated directly because loading does not pass
                             ' through TabPage2_Leave.
                             WebBrowser1.Document.Body.InnerHtml = TextBox1.Text
                         Case "attachments"
                             lstFiles.Items.Clear()
-                            For Each f In objKey.Split(";")
+                            For Each f In sValue.Split(";")
                                 If f.Trim <> "" Then
                                     lstFiles.Items.Add(f)
                                 End If
@@ -938,7 +938,7 @@ Public Class MailEditor
                         Case "chkindividual"
                             ' Setting the box raises CheckedChanged, which switches the form into
                             ' or out of personalised mode.
-                            chkIndividual.Checked = objKey
+                            chkIndividual.Checked = sValue
 
                     End Select
                 End If

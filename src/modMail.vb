@@ -171,11 +171,11 @@ Module modMail
         ' quoted text in the current culture's date format.
         Dim insStr As String = "INSERT INTO " & ts & "(emID,emTo,emSubject,emBody,emHTMLBody,emAttachments,emPrioritaet,emCC,emBCC,emFrom,SendeDatumGeplant,Status,Code,Name,AdressenName,Freigabe) VALUES (" & tTN(emID) & "," & tTN(emTo) & "," & tTN(emSubject) & "," & tTN(emBody) & "," & tTN(emHTMLBody) & "," & tTN(emAttachments) & "," & emPrioritaet & "," & tTN(emCC) & "," & tTN(emBCC) & "," & tTN(emFrom) & ",'" & SendeDatumGeplant & "',2," & tTN(Code) & "," & tTN(Name) & "," & tTN(AdressenName) & "," & Freigabe & ")"
 
-        Dim conn As New System.Data.OleDb.OleDbCommand
+        Dim dbComm As New System.Data.OleDb.OleDbCommand
 
-        conn.CommandText = insStr
-        conn.Connection = dbConn
-        conn.ExecuteNonQuery()
+        dbComm.CommandText = insStr
+        dbComm.Connection = dbConn
+        dbComm.ExecuteNonQuery()
 
     End Sub
 
@@ -742,12 +742,12 @@ Module modMail
 
     Sub SendMail(ByVal m As Net.Mail.MailMessage, ByVal MailServer As String, Optional ByVal MailPort As Integer = 25, Optional ByVal EnableSSL As Boolean = True, Optional ByVal AuthUsername As String = Nothing, Optional ByVal AuthPassword As String = Nothing)
 
-        Dim y As New Net.Mail.SmtpClient
+        Dim smtp As New Net.Mail.SmtpClient
 
-        y.DeliveryMethod = Net.Mail.SmtpDeliveryMethod.Network
-        y.Host = MailServer
-        y.Port = MailPort
-        y.Timeout = 10000
+        smtp.DeliveryMethod = Net.Mail.SmtpDeliveryMethod.Network
+        smtp.Host = MailServer
+        smtp.Port = MailPort
+        smtp.Timeout = 10000
 
         ' Credentials are used only when both user name and password are given, and EnableSSL
         ' takes effect only on this path.
@@ -759,14 +759,14 @@ Module modMail
             Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.SystemDefault
 
             Dim cred As New Net.NetworkCredential(AuthUsername, AuthPassword)
-            y.Credentials = cred
-            y.EnableSsl = EnableSSL
+            smtp.Credentials = cred
+            smtp.EnableSsl = EnableSSL
 
 
         End If
 
 
-        y.Send(m)
+        smtp.Send(m)
 
     End Sub
 
@@ -906,20 +906,20 @@ Module modMail
         ' A path like "Z:\docs\a.txt" on a drive mapped to \\srv\share returns
         ' "\\srv\share\docs\a.txt". Other paths, and any error, return MappedPath unchanged.
         On Error GoTo LocalError
-        Dim ServerPath As Object
+        Dim LocalName As Object
         GetNetPath = MappedPath
         If InStr(MappedPath, ":") <> 2 Then Exit Function  'not in the form x:\
-        ServerPath = MappedPath.Substring(0, 1)     'drive letter
-        ServerPath = ServerPath & ":"               'add colon back on
+        LocalName = MappedPath.Substring(0, 1)     'drive letter
+        LocalName = LocalName & ":"               'add colon back on
         lSize = lBUFFER_SIZE
         Dim lngCode As Long
         lpszRemoteName = Space$(lBUFFER_SIZE)
-        lngCode = WNetGetConnection32(ServerPath, lpszRemoteName, lSize)
+        lngCode = WNetGetConnection32(LocalName, lpszRemoteName, lSize)
         If lngCode = NO_ERROR Then
             ' The name ends at the first null character in the 255-character buffer; everything
             ' from there on is cut.
             lpszRemoteName = Left$(lpszRemoteName, InStr(lpszRemoteName, vbNullChar) - 1)
-            lpszRemoteName = Replace(MappedPath, ServerPath, Trim$(lpszRemoteName))
+            lpszRemoteName = Replace(MappedPath, LocalName, Trim$(lpszRemoteName))
             GetNetPath = lpszRemoteName
         End If
         Exit Function
