@@ -211,17 +211,15 @@ Public Class MailEditor
         Dim myRow As System.Data.DataRow
         'Datenbankverbindung initialisieren, um Felderliste zu erstellen
         Dim sOwner As String = ""
-        Dim tmpConnection
         sOwner = getTableOwner("Adressen")
         If sOwner <> "" Then
             sOwner &= "."
         End If
-        tmpConnection = Owner
         If dbConn Is Nothing Then Exit Sub
         If dbConn.State <> ConnectionState.Open Then dbConn.Open()
         dbComm = New OleDb.OleDbCommand
         dbComm.Connection = dbConn
-        dbComm.CommandText = "SELECT TOP 1 * FROM " & sOwner & "Adressen" & ""
+        dbComm.CommandText = "SELECT TOP 1 * FROM " & sOwner & "Adressen"
         Reader = dbComm.ExecuteReader
         mySchema = Reader.GetSchemaTable()
         FeldToolStripComboBox1.Items.Clear()

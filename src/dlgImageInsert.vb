@@ -114,8 +114,7 @@ Public Class dlgImageInsert
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click 'Bild einfügen unter Berücksichtigung der zu ersetzenden Daten
-        Dim answer As Boolean = (cmbImage.Text = "")
-        If answer Then
+        If cmbImage.Text = "" Then
             MsgBox("Bitte wählen Sie vor dem Einfügen zunächst ein Bild aus!", vbCritical + vbOKOnly, "Hinweis")
             Exit Sub
         End If

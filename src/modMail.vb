@@ -374,8 +374,7 @@ Module modMail
             If (IMG.src.StartsWith("file://")) Then
 
 
-                Dim p As String = IMG.src.Substring((8))
-                Dim suff As String = p.Substring(InStrRev(p, "."))
+                Dim p As String = IMG.src.Substring(8)
 
                 Dim fi As New System.IO.FileInfo(p)
 
@@ -445,7 +444,7 @@ Module modMail
             If (IMG.src.StartsWith("file://")) Then
 
 
-                Dim p As String = modDatabase.URLDecode(IMG.src.Substring((8)))
+                Dim p As String = modDatabase.URLDecode(IMG.src.Substring(8))
                 ' InStrRev is 1-based and Substring is 0-based, so this yields the text after the
                 ' last dot: "c:/a/b.jpg" has its dot at 7 and gives "jpg".
                 Dim suff As String = p.Substring(InStrRev(p, "."))
@@ -497,7 +496,7 @@ Module modMail
         Dim p1, p2, op1, cl1
         Dim i, o
         Dim tmp
-        Dim FieldName, FieldContent
+        Dim FieldContent
 
         FieldContent = ""
 
