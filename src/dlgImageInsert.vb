@@ -148,7 +148,7 @@ Public Class dlgImageInsert
                 If (imge.outerhtml.contains(Path.Combine(laufwerk, "dummy1.jpg"))) Then
                     imge.SetAttribute("border", "0")
                     iimg.src = Path.Combine(laufwerk, "dummy.jpg")
-                    iimg.style.setAttribute("DataSrc", cmbImage.Text, vbTextCompare)
+                    iimg.style.setAttribute("DataSrc", cmbImage.Text, 1)
                 End If
             Next
         End If

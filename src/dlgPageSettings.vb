@@ -34,7 +34,7 @@ Public Class dlgPageSettings
                 txtDelay.Text = s.Split(";"c)(0)
                 ' Text after the first "=" with quotes removed: "5;url='a.htm'" gives delay "5"
                 ' and target "a.htm".
-                If s.Contains("=") Then txtURL.Text = s.Split({"="c}, 2)(1).Replace(Chr(34), "")
+                If s.Contains("=") Then txtURL.Text = s.Split({"="c}, 2)(1).Replace(ControlChars.Quote, "")
                 txtURL.Text = txtURL.Text.Replace("'", "")
             End If
         End If

@@ -153,7 +153,7 @@ Friend Class dlgTable
             cmbDatasrc.Items.Clear()
             cmbDatasrc.Items.AddRange(Subtables.Split(";"c))
         End If
-        If pTable Is Nothing = False Then
+        If pTable IsNot Nothing Then
             ' Selection runs after the items are filled, because a DropDownList can only select an
             ' item already in its list.
             cmbDatasrc.SelectedItem = pTable.style.getAttribute("DataSrc") & ""

@@ -348,7 +348,7 @@ Friend Class dlgTextblock
         Dim tBaust As String
         Dim dbComm As OleDbCommand
 
-        If MsgBox("Soll der Mailbaustein '" & sBez & "' wirklich gelöscht werden?", MsgBoxStyle.Question + vbOKCancel + vbAbortRetryIgnore, "Mailbaustein löschen") = MsgBoxResult.Yes Then
+        If MsgBox("Soll der Mailbaustein '" & sBez & "' wirklich gelöscht werden?", MsgBoxStyle.Question + vbYesNoCancel, "Mailbaustein löschen") = MsgBoxResult.Yes Then
             'Vorher aus der Datenbank löschen
             'Über Variable kann man unter Access mehr erreichen!
             tBaust = "Mailbausteine"
@@ -383,7 +383,7 @@ Friend Class dlgTextblock
         Dim dbComm As OleDbCommand
 
 
-        If MsgBox("Soll der Text für '" & sBez & "' wirklich gelöscht werden?", MsgBoxStyle.Question + vbOKCancel + vbAbortRetryIgnore, "Text löschen") = MsgBoxResult.Yes Then
+        If MsgBox("Soll der Text für '" & sBez & "' wirklich gelöscht werden?", MsgBoxStyle.Question + vbYesNoCancel, "Text löschen") = MsgBoxResult.Yes Then
             'Vorher aus der Datenbank löschen
             'Über Variable kann man unter Access mehr erreichen!
             Dim vArr() As String = lstTexte.SelectedItem.ToString().Split(" "c)
