@@ -908,8 +908,8 @@ Module modMail
         Dim LocalName As Object
         GetNetPath = MappedPath
         If InStr(MappedPath, ":") <> 2 Then Exit Function  'not in the form x:\
-        LocalName = MappedPath.Substring(0, 1)     'drive letter
-        LocalName = LocalName & ":"               'add colon back on
+        LocalName = MappedPath.Substring(0, 1)      'drive letter
+        LocalName = LocalName & ":"                 'add colon back on
         lSize = lBUFFER_SIZE
         Dim lngCode As Long
         lpszRemoteName = Space$(lBUFFER_SIZE)
